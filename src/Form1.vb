@@ -179,7 +179,7 @@ Public Class Form1
         sWriter.Close()
     End Sub
 
-    Sub ListBox_Read(ByVal ListBox As ListBox, ByVal sFile As String)
+    Shared Sub ListBox_Read(ByVal ListBox As ListBox, ByVal sFile As String)
         Dim sReader As StreamReader
         Dim sLine As String
         Dim fInfo As FileInfo
