@@ -16,10 +16,6 @@ Public Class Form1
             MsgBox("Max. Anzahl Zeichen erreicht")
         End If
 
-        If txtMsg.Text.Length = 255 Then
-            MsgBox("Max. Anzahl Zeichen erreicht")
-        End If
-
         If txtMsg.Text.Length >= 0 Then
             btnSend.Enabled = True
         End If
