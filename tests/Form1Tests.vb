@@ -140,4 +140,13 @@ Public Class Form1Tests
         Assert.Equal("eenden", f.ComboBox1.SelectedText)
         Assert.True(key.Handled)
     End Sub
+
+    <Fact>
+    Public Sub LogViewListsTheLogFileInOrder()
+        File.WriteAllLines(logFile, {"An: pc-alpha: Eins am: 01.01.2005", "An: pc-beta: Zwei am: 02.01.2005"})
+        Start().Button2.PerformClick()
+        Dim logView = Application.OpenForms.OfType(Of frmLog)().Single()
+        Assert.Equal({"An: pc-alpha: Eins am: 01.01.2005", "An: pc-beta: Zwei am: 02.01.2005"}, logView.lbLogView.Items.Cast(Of String)())
+        logView.Dispose()
+    End Sub
 End Class
