@@ -149,4 +149,48 @@ Public Class Form1Tests
         Assert.Equal({"An: pc-alpha: Eins am: 01.01.2005", "An: pc-beta: Zwei am: 02.01.2005"}, logView.lbLogView.Items.Cast(Of String)())
         logView.Dispose()
     End Sub
+
+    ' Puts stubs/ first on this process's PATH, so that Shell finds the stand-in net.exe, and
+    ' gives it a fresh inbox file.
+    Private Shared Function UseNetStub() As String
+        Dim stubs = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs"))
+        Environment.SetEnvironmentVariable("PATH", stubs & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
+        Dim inbox = Path.GetTempFileName()
+        File.Delete(inbox)
+        Environment.SetEnvironmentVariable("NET_SEND_INBOX", inbox)
+        Return inbox
+    End Function
+
+    <Fact>
+    Public Sub SendDeliversTheMessageAndLogsIt()
+        Dim inbox = UseNetStub()
+        Dim f = Start()
+        f.txtHost.Text = "pc-alpha"
+        f.txtMsg.Text = "Hallo Welt"
+        Dim boxes = CloseBoxes(Sub() f.btnSend.PerformClick())
+        Assert.Equal({"Gesendet: Nachricht wurde an den Empfänger gesendet!"}, boxes)
+        Dim deadline = Date.Now.AddSeconds(10)
+        Do Until File.Exists(inbox) OrElse Date.Now > deadline
+            Threading.Thread.Sleep(100)
+        Loop
+        Assert.Equal({"pc-alpha: Hallo Welt"}, File.ReadAllLines(inbox))
+        Dim entry = Assert.Single(f.lbLog.Items.Cast(Of String)())
+        Assert.StartsWith("An: pc-alpha: Hallo Welt am: ", entry)
+        Assert.Equal({entry}, File.ReadAllLines(logFile))
+    End Sub
+
+    <Theory>
+    <InlineData("pc alpha")>
+    <InlineData("/pc-alpha")>
+    Public Sub SendRefusesABadHostAndStillLogs(ByVal host As String)
+        Dim inbox = UseNetStub()
+        Dim f = Start()
+        f.txtHost.Text = host
+        f.txtMsg.Text = "Hallo Welt"
+        Dim boxes = CloseBoxes(Sub() f.btnSend.PerformClick())
+        Assert.Equal({"Fehler: Konnte Nachricht nicht senden, Grund:" & vbNewLine & vbNewLine & "Ungültiger Hostname"}, boxes)
+        Threading.Thread.Sleep(500)
+        Assert.False(File.Exists(inbox))
+        Assert.StartsWith("An: " & host & ": Hallo Welt am: ", Assert.Single(File.ReadAllLines(logFile)))
+    End Sub
 End Class
