@@ -7,7 +7,7 @@ Imports Xunit
 Public Class Form1Tests
     Implements IDisposable
 
-    ' The same names Form1 builds; the program's own start (Form1) comes first in every test.
+    ' The files Form1 reads and writes, named as Form1 names them.
     Private ReadOnly pcFile As String = Application.StartupPath + "..\pc.txt"
     Private ReadOnly logFile As String = Application.StartupPath + "..\log.txt"
     Private form As Form1
@@ -35,7 +35,7 @@ Public Class Form1Tests
     End Sub
 
     ' Runs the action while a timer closes each message box it shows; returns "caption: text" per box.
-    Friend Shared Function CloseBoxes(ByVal action As Action) As List(Of String)
+    Private Shared Function CloseBoxes(ByVal action As Action) As List(Of String)
         Dim texts As New List(Of String)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
