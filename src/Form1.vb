@@ -157,9 +157,13 @@ Public Class Form1
     Private Sub lbHost_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbHost.DoubleClick
         ' The entry is removed and the file is saved at once, without a confirmation.
         lbHost.Items.Remove(lbHost.SelectedItem)
-        Dim sFile As String
-        sFile = Application.StartupPath + "..\pc.txt"
-        ListBox_Save(lbHost, sFile)
+        Try
+            Dim sFile As String
+            sFile = Application.StartupPath + "..\pc.txt"
+            ListBox_Save(lbHost, sFile)
+        Catch ex As Exception
+            MsgBox("Konnte PCs nicht speichern - nur bis zum Programmende verfügbar! Grund:" + vbNewLine + ex.Message, MsgBoxStyle.Information, "Fehler")
+        End Try
     End Sub
 
     Sub ListBox_Save(ByVal ListBox As ListBox, ByVal sFile As String)
@@ -205,11 +209,15 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
-        Dim sFile As String
-        sFile = Application.StartupPath + "..\pc.txt"
-        ' The host list is also saved on close, so entries whose earlier save failed still reach
-        ' the file.
-        ListBox_Save(lbHost, sFile)
+        Try
+            Dim sFile As String
+            sFile = Application.StartupPath + "..\pc.txt"
+            ' The host list is also saved on close, so entries whose earlier save failed still reach
+            ' the file.
+            ListBox_Save(lbHost, sFile)
+        Catch ex As Exception
+            MsgBox("Konnte PCs nicht speichern! Grund:" + vbNewLine + ex.Message, MsgBoxStyle.Information, "Fehler")
+        End Try
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

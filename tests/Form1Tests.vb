@@ -122,6 +122,24 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub HostListThatCannotBeSavedShowsABoxOnRemoveAndClose()
+        File.WriteAllLines(pcFile, {"pc-alpha"})
+        Dim f = Start()
+        File.Delete(pcFile)
+        Directory.CreateDirectory(pcFile)
+        Try
+            f.lbHost.SelectedIndex = 0
+            Dim boxes = CloseBoxes(Sub() Raise(f.lbHost, "OnDoubleClick", EventArgs.Empty))
+            Assert.StartsWith("Fehler: Konnte PCs nicht speichern", Assert.Single(boxes))
+            Assert.Empty(f.lbHost.Items)
+            boxes = CloseBoxes(Sub() f.Close())
+            Assert.StartsWith("Fehler: Konnte PCs nicht speichern", Assert.Single(boxes))
+        Finally
+            Directory.Delete(pcFile)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SendTooltipNamesTheHost()
         Dim f = Start()
         Raise(f.btnSend, "OnMouseHover", EventArgs.Empty)
