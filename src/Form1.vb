@@ -81,9 +81,9 @@ Public Class Form1
             MsgBox("Konnte Daten nicht aus Datei lesen! Grund:" + vbNewLine + ex.Message, MsgBoxStyle.Information, "Fehler")
         End Try
         Try
-            Dim ueFile As String
-            ueFile = Application.StartupPath + "..\log.txt"
-            ListBox_Read(lbLog, ueFile)
+            Dim lFile As String
+            lFile = Application.StartupPath + "..\log.txt"
+            ListBox_Read(lbLog, lFile)
         Catch ex As Exception
             MsgBox("Logdatei konnte (noch) nicht gelesen werden!" + vbNewLine + "Sie wird erst erstellt, wenn Nachrichten versendet werden!", MsgBoxStyle.Information, "Logdatei")
         End Try
