@@ -12,7 +12,7 @@ Public Class Form1
     End Sub
 
     Private Sub txtMsg_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMsg.TextChanged
-        If txtMsg.Text.Length = 255 Then
+        If txtMsg.Text.Length = txtMsg.MaxLength Then
             MsgBox("Max. Anzahl Zeichen erreicht")
         End If
 
@@ -20,7 +20,7 @@ Public Class Form1
             btnSend.Enabled = True
         End If
 
-        If txtHost.Text.Length = 255 Then
+        If txtHost.Text.Length = txtHost.MaxLength Then
             MsgBox("Max. Anzahl Zeichen erreicht")
         End If
 
@@ -45,7 +45,7 @@ Public Class Form1
     End Sub
 
     Private Sub txtHost_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtHost.TextChanged
-        If txtHost.Text.Length = 255 Then
+        If txtHost.Text.Length = txtHost.MaxLength Then
             MsgBox("Max. Anzahl Zeichen erreicht")
         End If
 
@@ -54,7 +54,7 @@ Public Class Form1
             btnSend.Enabled = True
         End If
 
-        If txtMsg.Text.Length = 255 Then
+        If txtMsg.Text.Length = txtMsg.MaxLength Then
             MsgBox("Max. Anzahl Zeichen erreicht")
         End If
 
